@@ -1,0 +1,2 @@
+Partial Class LANNELIA_SCMDataSet
+End Class
