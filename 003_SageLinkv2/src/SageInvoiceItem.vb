@@ -118,6 +118,7 @@ Public Class SageInvoiceItem
     Public Function GetFirstInvoiceItem() As SageInvoiceItem
         Dim oInvoiceItem As New SageInvoiceItem
 
+        If oInvoiceItem.Record.MoveFirst() Then Return oInvoiceItem
         Return Nothing
     End Function
 
