@@ -6,7 +6,7 @@ export MONO_IOMAP=all
 dotnet build Solution.sln -c Release -nologo -v q || exit 1
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
 passed=0; failed=0
-for dll in tests/*/bin/Release/net48/*.Tests.dll; do
+for dll in tests/*/bin/Release/net48/*.Tests.dll tests/*/bin/Release/net48/*.Tests.exe; do
   xml=$(mktemp)
   (cd "$(dirname "$dll")" && xvfb-run -a mono "$runner" "$(basename "$dll")" -nologo -noshadow -xml "$xml")
   p=$(grep -o '<assembly [^>]*' "$xml" | grep -o ' passed="[0-9]*"' | grep -o '[0-9]*')

@@ -246,6 +246,7 @@ Public Class frmMain
                 If _bInstallLicense Then
                     If Not SetupLicense() Then
                         DisplayPage(enumPage.eError, "Unable to install a new license within the database, please contact SytaLor Ltd. for support")
+                        Exit Sub
                     End If
                 End If
                 If Not bResult Then

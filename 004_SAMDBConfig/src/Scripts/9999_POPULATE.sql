@@ -1,0 +1,4 @@
+USE [ServiceManager];
+GO
+INSERT INTO [dbo].[Roles] ([RoleName]) VALUES ('User');
+GO
