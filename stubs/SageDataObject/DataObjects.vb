@@ -99,13 +99,15 @@ Namespace SdoCore
             {"PriceListRecord", {"REFERENCE"}}, {"PriceListData", {"REFERENCE"}}, {"PriceRecord", {"REFERENCE", "STOCK_CODE"}},
             {"Invoice", {"INVOICE_NUMBER"}}, {"InvoiceItem", {"INVOICE_NUMBER", "ITEM_NUMBER"}},
             {"SopItem", {"ORDER_NUMBER", "ITEM_NUMBER"}}, {"SplitData", {"TRAN_NUMBER", "ITEM_NUMBER"}}}
+        Private Shared ReadOnly _vKinds As New Dictionary(Of String, String) From {{"InvoicePost", "Invoice"}, {"InvoiceRecord", "Invoice"}}
         Friend Workspace As WorkSpaceBase
         Friend Scope As Dictionary(Of String, Object)
         Public ReadOnly Property Fields As New Fields
 
-        Friend Overridable ReadOnly Property Kind As String
+        ''' <summary>The class name, but for invoice posts and records, which share the kind Invoice.</summary>
+        Friend ReadOnly Property Kind As String
             Get
-                Return Me.GetType().Name
+                Return If(_vKinds.ContainsKey(Me.GetType().Name), _vKinds(Me.GetType().Name), Me.GetType().Name)
             End Get
         End Property
 
@@ -194,9 +196,14 @@ Namespace SdoCore
     Public MustInherit Class Post(Of TItem As {DataObject, New})
         Inherits DataObject
         Implements IPost(Of TItem)
+        Private Shared ReadOnly _vNumbers As New Dictionary(Of String, String) From {{"TransactionPost", "TRAN_NUMBER"}, {"SopPost", "ORDER_NUMBER"}, {"Invoice", "INVOICE_NUMBER"}}
         Private _oItems As Items(Of TItem)
 
-        Protected MustOverride ReadOnly Property NumberField As String
+        Private ReadOnly Property NumberField As String
+            Get
+                Return _vNumbers(Kind)
+            End Get
+        End Property
 
         Public ReadOnly Property Header As Fields Implements IPost(Of TItem).Header
             Get
@@ -238,10 +245,31 @@ Namespace SdoCore
         End Function
     End Class
 
-    Public Class SalesRecordBase
-        Inherits DataObject
+    Public Interface ISalesData
+        ReadOnly Property Fields As Fields
+    End Interface
 
-        Public Property Memo As String
+    Public Interface ISalesRecord
+        Inherits ISalesData
+        Property Memo As String
+    End Interface
+
+    Public Class SalesDataBase
+        Inherits DataObject
+        Implements ISalesData
+
+        Private ReadOnly Property ISalesData_Fields As Fields Implements ISalesData.Fields
+            Get
+                Return Fields
+            End Get
+        End Property
+    End Class
+
+    Public Class SalesRecordBase
+        Inherits SalesDataBase
+        Implements ISalesRecord
+
+        Public Property Memo As String Implements ISalesRecord.Memo
             Get
                 Return CStr(Fields("MEMO").Value)
             End Get
@@ -254,12 +282,6 @@ Namespace SdoCore
     ''' <summary>An invoice; Link gives its items, moved to the first.</summary>
     Public Class InvoiceRecordBase(Of TItem As {DataObject, New})
         Inherits DataObject
-
-        Friend Overrides ReadOnly Property Kind As String
-            Get
-                Return "Invoice"
-            End Get
-        End Property
 
         Public Function Link() As TItem
             Dim oItem As New TItem With {.Workspace = Workspace}

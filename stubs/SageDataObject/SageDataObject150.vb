@@ -21,43 +21,21 @@ Namespace SageDataObject150
     End Enum
 
     Public Interface ISalesRecord
-        ReadOnly Property Fields As Fields
-        Property Memo As String
+        Inherits SdoCore.ISalesRecord
     End Interface
 
     Public Class SalesRecord
         Inherits SalesRecordBase
         Implements ISalesRecord
-
-        Private ReadOnly Property ISalesRecord_Fields As Fields Implements ISalesRecord.Fields
-            Get
-                Return Fields
-            End Get
-        End Property
-
-        Private Property ISalesRecord_Memo As String Implements ISalesRecord.Memo
-            Get
-                Return Memo
-            End Get
-            Set(ByVal value As String)
-                Memo = value
-            End Set
-        End Property
     End Class
 
     Public Interface ISalesData
-        ReadOnly Property Fields As Fields
+        Inherits SdoCore.ISalesData
     End Interface
 
     Public Class SalesData
-        Inherits DataObject
+        Inherits SalesDataBase
         Implements ISalesData
-
-        Private ReadOnly Property ISalesData_Fields As Fields Implements ISalesData.Fields
-            Get
-                Return Fields
-            End Get
-        End Property
     End Class
 
     Public Class StockRecord
@@ -70,12 +48,6 @@ Namespace SageDataObject150
 
     Public Class TransactionPost
         Inherits Post(Of SplitData)
-
-        Protected Overrides ReadOnly Property NumberField As String
-            Get
-                Return "TRAN_NUMBER"
-            End Get
-        End Property
     End Class
 
     Public Class SopItem
@@ -89,11 +61,5 @@ Namespace SageDataObject150
     Public Class SopPost
         Inherits Post(Of SopItem)
         Implements ISopPost
-
-        Protected Overrides ReadOnly Property NumberField As String
-            Get
-                Return "ORDER_NUMBER"
-            End Get
-        End Property
     End Class
 End Namespace
