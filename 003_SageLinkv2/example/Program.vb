@@ -4,9 +4,9 @@
 ''' </summary>
 Module Program
     Sub Main(ByVal args() As String)
-        SageConnection15.DataPath = args(0)
-        SageConnection15.UserName = args(1)
-        SageConnection15.Password = args(2)
+        SageConnection.DataPath = args(0)
+        SageConnection.UserName = args(1)
+        SageConnection.Password = args(2)
 
         Dim oCustomer As New SageSalesRecord15()
         oCustomer.AccountRef = "EXAMPLE01"

@@ -1,6 +1,6 @@
 Imports System.IO
 
-''' <summary>Each test works on a fresh company data folder shared by the four versions.</summary>
+''' <summary>Each test works on a fresh company data folder, which the four versions share.</summary>
 Public Class SageLinkTests
     Implements IDisposable
 
@@ -8,10 +8,7 @@ Public Class SageLinkTests
 
     Public Sub New()
         Directory.CreateDirectory(_sData)
-        SageConnection12.DataPath = _sData
-        SageConnection13.DataPath = _sData
-        SageConnection14.DataPath = _sData
-        SageConnection15.DataPath = _sData
+        SageConnection.DataPath = _sData
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -31,7 +28,7 @@ Public Class SageLinkTests
 
     <Fact>
     Public Sub ConnectionIsRefusedForAMissingDataFolder()
-        SageConnection13.DataPath = Path.Combine(_sData, "missing")
+        SageConnection.DataPath = Path.Combine(_sData, "missing")
         Dim ex = Assert.ThrowsAny(Of Exception)(Function() New SageSalesRecord13())
         Assert.Contains("Unable to connect", ex.Message)
     End Sub
