@@ -27,6 +27,7 @@ Public Class CHSLKeyGen
         Using oSha As SHA256 = SHA256.Create()
             aHash = oSha.ComputeHash(Encoding.UTF8.GetBytes(CustomerName.ToUpperInvariant() & "|" & CustomerEmail.ToLowerInvariant() & "|" & CustomerID))
         End Using
+        Array.Clear(_aRegKey, 0, C_BLOCKS)
         For i As Integer = 0 To C_BLOCKS * C_BLOCK_LENGTH - 1
             _aRegKey(i \ C_BLOCK_LENGTH) &= C_ALPHABET(aHash(i) Mod C_ALPHABET.Length)
         Next

@@ -102,6 +102,7 @@ Public Class WizardTests
         oWizard.Click("cmdNext", DialogResult.Yes)
         Assert.Contains("Do you wish to retry?", oWizard.Messages.Single())
         Assert.Equal("grpRegConfirm", oWizard.Page())
+        Assert.Equal(sKey, String.Concat(Enumerable.Range(1, 5).Select(Function(i) oWizard.Find(Of TextBox)("txtKey" & i).Text)))
         Assert.Equal(1, ExitCodeOf("refused"))
     End Sub
 
