@@ -93,7 +93,8 @@ Public Class WizardTests
         oWizard.Find(Of RadioButton)("optRegistered").Checked = True
         oWizard.Click("cmdNext")
         Assert.Equal("grpRegConfirm", oWizard.Page())
-        Dim sKey As String = String.Concat(Enumerable.Range(1, 5).Select(Function(i) oWizard.Find(Of TextBox)("txtKey" & i).Text))
+        Dim fnShownKey As Func(Of String) = Function() String.Concat(Enumerable.Range(1, 5).Select(Function(i) oWizard.Find(Of TextBox)("txtKey" & i).Text))
+        Dim sKey As String = fnShownKey()
         Assert.Equal(25, sKey.Length)
 
         For i As Integer = 1 To 5
@@ -102,7 +103,7 @@ Public Class WizardTests
         oWizard.Click("cmdNext", DialogResult.Yes)
         Assert.Contains("Do you wish to retry?", oWizard.Messages.Single())
         Assert.Equal("grpRegConfirm", oWizard.Page())
-        Assert.Equal(sKey, String.Concat(Enumerable.Range(1, 5).Select(Function(i) oWizard.Find(Of TextBox)("txtKey" & i).Text)))
+        Assert.Equal(sKey, fnShownKey())
         Assert.Equal(1, ExitCodeOf("refused"))
     End Sub
 
