@@ -75,10 +75,12 @@ namespace GradientPanelApp
 		}
 
 		/// <summary>
-		/// The base handlers are not called, so the matching changed events are never raised.
+		/// The base handlers of the back colour, location and text alignment changes are not called,
+		/// so their matching changed events are never raised.
 		/// </summary>
 		protected override void OnSizeChanged(EventArgs e)
 		{
+			base.OnSizeChanged(e);
 			InvalidateParent();
 		}
 
@@ -99,11 +101,13 @@ namespace GradientPanelApp
 
 		protected override void OnTextChanged(EventArgs e)
 		{
+			base.OnTextChanged(e);
 			InvalidateParent();
 		}
 
 		protected override void InitLayout()
 		{
+			base.InitLayout();
 			InvalidateParent();
 		}
 	}

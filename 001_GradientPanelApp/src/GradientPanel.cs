@@ -93,5 +93,14 @@ namespace GradientPanelApp
 			base.OnBackColorChanged(e);
 			CreateBrush();
 		}
+
+		protected override void Dispose(bool disposing)
+		{
+			if (disposing && brush != null)
+			{
+				brush.Dispose();
+			}
+			base.Dispose(disposing);
+		}
 	}
 }

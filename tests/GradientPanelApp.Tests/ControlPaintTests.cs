@@ -73,4 +73,20 @@ public class ControlPaintTests
 		label.Render(bmp);
 		Near(Color.Red, bmp.GetPixel(40, 15), 0);
 	}
+
+	[Fact]
+	public void AlphaLabelResizesToNewTextAndRaisesTextAndSizeChanged()
+	{
+		Control parent = new Control { Size = new Size(200, 100) };
+		Label label = new Label { AutoSize = true, Text = "a" };
+		parent.Controls.Add(label);
+		int changes = 0, resizes = 0;
+		label.TextChanged += (sender, e) => changes++;
+		label.SizeChanged += (sender, e) => resizes++;
+		int width = label.Width;
+		label.Text = "a much longer text";
+		Assert.Equal(1, changes);
+		Assert.Equal(1, resizes);
+		Assert.True(label.Width > width, $"width stayed {label.Width}");
+	}
 }
