@@ -733,6 +733,7 @@ Public Class frmMain
                 vCurrentQuery.Add(line)
             End If
         Loop
+        sr.Close()
 
         If String.Compare(vCurrentQuery.Item(vCurrentQuery.Count - 1), "GO") <> 0 Then
             vCurrentQuery.Add("GO")
@@ -842,8 +843,8 @@ Public Class frmMain
         _sTitle = My.Application.Info.Title
 
         Text = Text & " v" & My.Application.Info.Version.Major _
-                                    & "." & My.Application.Info.Version.MajorRevision & "." _
-                                    & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.MinorRevision
+                                    & "." & My.Application.Info.Version.Minor & "." _
+                                    & My.Application.Info.Version.Build & "." & My.Application.Info.Version.Revision
 
         _oLANNELIAKeyGen = New CHSLKeyGen
 

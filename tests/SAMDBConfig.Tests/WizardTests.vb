@@ -36,7 +36,7 @@ Public Class WizardTests
     Public Sub OpensOnTheWelcomePageTitledWithItsVersionAndCancelAsksFirst()
         Dim oWizard As New Wizard()
         Assert.Equal("grpStep1", oWizard.Page())
-        Assert.Equal("SAM Install and Configuration v1.0.4.0", oWizard.Form.Text)
+        Assert.Equal("SAM Install and Configuration v1.4.0.0", oWizard.Form.Text)
         oWizard.Click("cmdCancel", DialogResult.No)
         Assert.Contains("abort the installation", oWizard.Messages.Single())
         Assert.Equal("grpStep1", oWizard.Page())
