@@ -95,11 +95,12 @@ Public Class SagePriceListRecord
     End Sub
 
     ''' <summary>
-    ''' Drops the reference and forces a collection so the COM record can be released before the
-    ''' base connection is disposed.
+    ''' Drops the references and forces a collection so the COM record and data can be released
+    ''' before the base connection is disposed.
     ''' </summary>
     Public Sub Dispose()
         Me._oRecord = Nothing
+        Me._oData = Nothing
         GC.Collect()
 
         MyBase.Dispose()
