@@ -97,8 +97,11 @@ Public Class ActConnection
 		' object is kept for the next attempt.
 		Try
 			_oFramework.LogOn(Me.PadFile, Me.UserName, Me.Password)
-		Catch e As Exception
+		Catch e As UnauthorizedAccessException
 			MsgBox("The ACT! Username And/Or Password are incorrect for this user", MsgBoxStyle.Exclamation)
+			Return False
+		Catch e As Exception
+			MsgBox(e.Message, MsgBoxStyle.Exclamation)
 			Return False
 		End Try
 
