@@ -1,5 +1,5 @@
 ' Stand-in for the CRM's SDK (Act.Framework and Act.Shared.Collections), which can't be had here: a
-' plain working replacement written from the callers in 002_SageAct. The pad file names a database
+' plain working replacement written from the callers in SageAct. The pad file names a database
 ' file beside it; that plain text file holds one line a user (USER, name, password) and one line a
 ' contact (CONTACT, ID, then FIELD=value pairs), tab-separated with escaped values.
 Imports System.ComponentModel

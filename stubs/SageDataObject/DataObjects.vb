@@ -1,5 +1,5 @@
 ' Stand-in for the accounting program's data objects (SageDataObject120 to 150), which can't be had
-' here: a plain working replacement written from the callers in 003_SageLinkv2. A workspace connects
+' here: a plain working replacement written from the callers in SageLinkv2. A workspace connects
 ' to a company data folder, and every record or post keeps its fields in a text file of that folder
 ' named after its kind, one line a record. The version namespaces hold thin classes over this core.
 Imports System.Globalization
