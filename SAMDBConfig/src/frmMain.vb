@@ -63,7 +63,7 @@ Public Class frmMain
 
             Case enumPage.eInstallSQL
                 If _eInstallSQL = enumSQLInstall.eDatabaseOnly Then
-                    eResult = MsgBox("You have chosen to upgrade your existing database, do you also need to upgrade your current license information?", CType(MsgBoxStyle.YesNo + MsgBoxStyle.Question, MsgBoxStyle))
+                    eResult = MsgBox("You have chosen to upgrade your existing database, do you also need to upgrade your current license information?", MsgBoxStyle.YesNo + MsgBoxStyle.Question)
                     If eResult = Windows.Forms.DialogResult.No Then
                         _bInstallLicense = False
                         _eCurrentPage += 2
@@ -77,12 +77,12 @@ Public Class frmMain
 
             Case enumPage.eRegistration
                 If txtCompanyName.Text.Length < 5 Then
-                    MsgBox("Please specify a valid company name", CType(MsgBoxStyle.Critical, MsgBoxStyle), _sTitle)
+                    MsgBox("Please specify a valid company name", MsgBoxStyle.Critical, _sTitle)
                     Exit Sub
                 End If
 
                 If Not txtEmail.Text.Contains("@") Or txtEmail.Text.Length < 5 Then
-                    MsgBox("Please specify a valid email address", CType(MsgBoxStyle.Critical, MsgBoxStyle), _sTitle)
+                    MsgBox("Please specify a valid email address", MsgBoxStyle.Critical, _sTitle)
                     Exit Sub
                 End If
 
@@ -104,7 +104,7 @@ Public Class frmMain
                     .SetRespKeyBlock(4, txtConfirm5.Text)
 
                     If Not .ChallengeRespKey Then
-                        eResult = MsgBox(.ErrorMessage & vbCrLf & "Do you wish to retry?", CType(MsgBoxStyle.Critical + MsgBoxStyle.YesNo + MsgBoxStyle.Question, MsgBoxStyle), _sTitle)
+                        eResult = MsgBox(.ErrorMessage & vbCrLf & "Do you wish to retry?", MsgBoxStyle.Critical + MsgBoxStyle.YesNo + MsgBoxStyle.Question, _sTitle)
                         If eResult = Windows.Forms.DialogResult.No Then
                             'abort
                             DisplayPage(enumPage.eError, .ErrorMessage)
@@ -150,7 +150,7 @@ Public Class frmMain
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
         Dim eResult As DialogResult
 
-        eResult = MsgBox("Are you sure that you want to abort the installation?", CType(MsgBoxStyle.YesNo + MsgBoxStyle.Question, MsgBoxStyle))
+        eResult = MsgBox("Are you sure that you want to abort the installation?", MsgBoxStyle.YesNo + MsgBoxStyle.Question)
 
         If eResult = Windows.Forms.DialogResult.Yes Then
             End
@@ -165,7 +165,7 @@ Public Class frmMain
         End If
     End Sub
 
-    Private Sub DisplayPage(ByVal enumPage As enumPage, Optional ByVal sErrorMessage As String = "")
+    Private Sub DisplayPage(ByVal ePage As enumPage, Optional ByVal sErrorMessage As String = "")
         Dim bResult As Boolean
         Dim nResult As Integer
         Dim sProductKey As String = String.Empty
@@ -179,9 +179,9 @@ Public Class frmMain
         grpRegConfirm.Visible = False
         grpLogonDetails.Visible = False
 
-        _eCurrentPage = enumPage
+        _eCurrentPage = ePage
 
-        Select Case enumPage
+        Select Case ePage
             Case enumPage.eWelcome
                 SetButtons(True, False, True)
                 grpStep1.Visible = True
@@ -306,7 +306,6 @@ Public Class frmMain
 
     Private Function InstallSQL(ByVal sProductKey As String) As Integer
         Dim eResult As DialogResult
-        Dim nResult As Integer
         Dim stm As Stream = Nothing
         Dim rd() As Byte
         Dim sIniFileLocation, sArguments As String
@@ -427,7 +426,6 @@ Public Class frmMain
 
     Private Function InstallDatabase(ByRef bSameVersion As Boolean) As Boolean
         Dim bInstalled As Boolean
-        Dim bComplete As Boolean
         Dim bCleared As Boolean
         Dim bCleanInstall As Boolean
         Dim nProgress As Integer = 0
@@ -664,7 +662,7 @@ Public Class frmMain
         oUserTA.FillByUserName(oUserDT, _sUserName)
 
         If oUserDT.Count = 1 Then
-            eResult = MsgBox("This User account already exists in the Database, do you want to use this Account as the Administration account?", CType(MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, MsgBoxStyle))
+            eResult = MsgBox("This User account already exists in the Database, do you want to use this Account as the Administration account?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question)
             If eResult = Windows.Forms.DialogResult.Yes Then
                 bUpdateUser = True
             Else
@@ -707,13 +705,13 @@ Public Class frmMain
         Return True
     End Function
 
-    Private Function CreateQuery(ByVal sFIle As String, Optional ByVal vCurrentQuery As List(Of String) = Nothing, Optional ByVal nThisVersion As Integer = C_VERSION) As List(Of String)
+    Private Function CreateQuery(ByVal sFile As String, Optional ByVal vCurrentQuery As List(Of String) = Nothing, Optional ByVal nThisVersion As Integer = C_VERSION) As List(Of String)
         Dim sr As StreamReader
         Dim line As String
         Dim rnames() As String = System.Reflection.Assembly.GetCallingAssembly.GetManifestResourceNames()
 
         For Each sname As String In rnames
-            If sname.EndsWith(nThisVersion & "_" & sFIle & ".sql") Then
+            If sname.EndsWith(nThisVersion & "_" & sFile & ".sql") Then
                 sr = New StreamReader(System.Reflection.Assembly.GetCallingAssembly.GetManifestResourceStream(sname))
                 Exit For
             End If
