@@ -120,9 +120,9 @@ Public Class SageSOPItemRecord13
 
     Public Sub New(ByVal oSOP As SageSOPPost13)
         MyBase.New()
-        ' Record is cast to ISopPost to reach its Items. The item is added before the check below,
-        ' so each construction grows the order by one line.
-        _oRecord = CType(oSOP.Record, SageDataObject130.ISopPost).Items.Add()
+        ' The item is added before the check below, so each construction grows the order by one
+        ' line.
+        _oRecord = oSOP.Record.Items.Add()
 
         'Check record creation
         If _oRecord Is Nothing Then

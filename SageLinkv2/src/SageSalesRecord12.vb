@@ -72,15 +72,15 @@ Public Class SageSalesRecord12
     End Property
     
     ''' <summary>
-    ''' Memo is read and written through the ISalesRecord.Memo member rather than the Fields
+    ''' Memo is read and written through the record's Memo member rather than the Fields
     ''' collection. MemoOffset and MemoSize are separate fields.
     ''' </summary>
     Public Property Memo As String
         Get
-            Return CType(_oRecord, SageDataObject120.ISalesRecord).Memo
+            Return _oRecord.Memo
         End Get
         Set(value As String)
-            CType(_oRecord, SageDataObject120.ISalesRecord).Memo = value
+            _oRecord.Memo = value
         End Set
     End Property
     
@@ -91,7 +91,7 @@ Public Class SageSalesRecord12
     ''' </summary>
     Public Property AccountRef As String
         Get
-            Return CStr(CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eAccountRef)).Value)
+            Return CStr(Record.Fields.Item(FieldName(enumFieldName.eAccountRef)).Value)
         End Get
         Set(value As String)
             ' Left comes from Microsoft.VisualBasic and keeps the first eight characters, so
@@ -100,245 +100,245 @@ Public Class SageSalesRecord12
             If value.Length > 8 Then value = Left(value, 8)
             ' The truncated value is the one written to both objects, so the record and the data
             ' never differ in length here.
-            CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eAccountRef)).Value = value
-            CType(Data, SageDataObject120.ISalesData).Fields.Item(FieldName(enumFieldName.eAccountRef)).Value = value
+            Record.Fields.Item(FieldName(enumFieldName.eAccountRef)).Value = value
+            Data.Fields.Item(FieldName(enumFieldName.eAccountRef)).Value = value
         End Set
     End Property
     Public Property ContactName As String
         Get
-            Return CStr(CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eContactName)).Value)
+            Return CStr(Record.Fields.Item(FieldName(enumFieldName.eContactName)).Value)
         End Get
         Set(value As String)
-            CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eContactName)).Value = value
+            Record.Fields.Item(FieldName(enumFieldName.eContactName)).Value = value
         End Set
     End Property
     Public Property Address1 As String
         Get
-            Return CStr(CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eAddress1)).Value)
+            Return CStr(Record.Fields.Item(FieldName(enumFieldName.eAddress1)).Value)
         End Get
         Set(value As String)
-            CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eAddress1)).Value = value
+            Record.Fields.Item(FieldName(enumFieldName.eAddress1)).Value = value
             ' Address1 is mirrored to SalesData; Address2 to Address4 are not.
-            CType(Data, SageDataObject120.ISalesData).Fields.Item(FieldName(enumFieldName.eAddress1)).Value = value
+            Data.Fields.Item(FieldName(enumFieldName.eAddress1)).Value = value
         End Set
     End Property
     Public Property Address2 As String
         Get
-            Return CStr(CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eAddress2)).Value)
+            Return CStr(Record.Fields.Item(FieldName(enumFieldName.eAddress2)).Value)
         End Get
         Set(value As String)
-            CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eAddress2)).Value = value
+            Record.Fields.Item(FieldName(enumFieldName.eAddress2)).Value = value
         End Set
     End Property
     Public Property Address3 As String
         Get
-            Return CStr(CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eAddress3)).Value)
+            Return CStr(Record.Fields.Item(FieldName(enumFieldName.eAddress3)).Value)
         End Get
         Set(value As String)
-            CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eAddress3)).Value = value
+            Record.Fields.Item(FieldName(enumFieldName.eAddress3)).Value = value
         End Set
     End Property
     Public Property Address4 As String
         Get
-            Return CStr(CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eAddress4)).Value)
+            Return CStr(Record.Fields.Item(FieldName(enumFieldName.eAddress4)).Value)
         End Get
         Set(value As String)
-            CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eAddress4)).Value = value
+            Record.Fields.Item(FieldName(enumFieldName.eAddress4)).Value = value
         End Set
     End Property
     Public Property Address5 As String
         Get
-            Return CStr(CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eAddress5)).Value)
+            Return CStr(Record.Fields.Item(FieldName(enumFieldName.eAddress5)).Value)
         End Get
         Set(value As String)
-            CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eAddress5)).Value = value
+            Record.Fields.Item(FieldName(enumFieldName.eAddress5)).Value = value
             ' Address5 is mirrored to SalesData like Address1.
-            CType(Data, SageDataObject120.ISalesData).Fields.Item(FieldName(enumFieldName.eAddress5)).Value = value
+            Data.Fields.Item(FieldName(enumFieldName.eAddress5)).Value = value
         End Set
     End Property
     Public Property CountryCode As String
         Get
-            Return CStr(CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eCountry)).Value)
+            Return CStr(Record.Fields.Item(FieldName(enumFieldName.eCountry)).Value)
         End Get
         Set(value As String)
-            CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eCountry)).Value = value
+            Record.Fields.Item(FieldName(enumFieldName.eCountry)).Value = value
             ' The property is named CountryCode but maps through eCountry to the COUNTRY_CODE
             ' field.
-            CType(Data, SageDataObject120.ISalesData).Fields.Item(FieldName(enumFieldName.eCountry)).Value = value
+            Data.Fields.Item(FieldName(enumFieldName.eCountry)).Value = value
         End Set
     End Property
     Public Property Name As String
         Get
-            Return CStr(CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eName)).Value)
+            Return CStr(Record.Fields.Item(FieldName(enumFieldName.eName)).Value)
         End Get
         Set(value As String)
-            CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eName)).Value = value
+            Record.Fields.Item(FieldName(enumFieldName.eName)).Value = value
             ' Name is mirrored to SalesData along with the account reference.
-            CType(Data, SageDataObject120.ISalesData).Fields.Item(FieldName(enumFieldName.eName)).Value = value
+            Data.Fields.Item(FieldName(enumFieldName.eName)).Value = value
         End Set
     End Property
     Public Property Email As String
         Get
-            Return CStr(CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eEmail)).Value)
+            Return CStr(Record.Fields.Item(FieldName(enumFieldName.eEmail)).Value)
         End Get
         Set(value As String)
-            CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eEmail)).Value = value
+            Record.Fields.Item(FieldName(enumFieldName.eEmail)).Value = value
         End Set
     End Property
     Public Property Telephone As String
         Get
-            Return CStr(CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eTelephone)).Value)
+            Return CStr(Record.Fields.Item(FieldName(enumFieldName.eTelephone)).Value)
         End Get
         Set(value As String)
-            CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eTelephone)).Value = value
+            Record.Fields.Item(FieldName(enumFieldName.eTelephone)).Value = value
         End Set
     End Property
     Public Property Telephone2 As String
         Get
-            Return CStr(CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eTelephone2)).Value)
+            Return CStr(Record.Fields.Item(FieldName(enumFieldName.eTelephone2)).Value)
         End Get
         Set(value As String)
-            CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eTelephone2)).Value = value
+            Record.Fields.Item(FieldName(enumFieldName.eTelephone2)).Value = value
         End Set
     End Property
     Public Property Fax As String
         Get
-            Return CStr(CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eFax)).Value)
+            Return CStr(Record.Fields.Item(FieldName(enumFieldName.eFax)).Value)
         End Get
         Set(value As String)
-            CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eFax)).Value = value
+            Record.Fields.Item(FieldName(enumFieldName.eFax)).Value = value
         End Set
     End Property
     Public Property DeliveryAddress1 As String
         Get
-            Return CStr(CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eDeliveryAddress1)).Value)
+            Return CStr(Record.Fields.Item(FieldName(enumFieldName.eDeliveryAddress1)).Value)
         End Get
         Set(value As String)
-            CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eDeliveryAddress1)).Value = value
+            Record.Fields.Item(FieldName(enumFieldName.eDeliveryAddress1)).Value = value
         End Set
     End Property
     Public Property DeliveryAddress2 As String
         Get
-            Return CStr(CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eDeliveryAddress2)).Value)
+            Return CStr(Record.Fields.Item(FieldName(enumFieldName.eDeliveryAddress2)).Value)
         End Get
         Set(value As String)
-            CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eDeliveryAddress2)).Value = value
+            Record.Fields.Item(FieldName(enumFieldName.eDeliveryAddress2)).Value = value
         End Set
     End Property
     Public Property DeliveryAddress3 As String
         Get
-            Return CStr(CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eDeliveryAddress3)).Value)
+            Return CStr(Record.Fields.Item(FieldName(enumFieldName.eDeliveryAddress3)).Value)
         End Get
         Set(value As String)
-            CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eDeliveryAddress3)).Value = value
+            Record.Fields.Item(FieldName(enumFieldName.eDeliveryAddress3)).Value = value
         End Set
     End Property
     Public Property DeliveryAddress4 As String
         Get
-            Return CStr(CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eDeliveryAddress4)).Value)
+            Return CStr(Record.Fields.Item(FieldName(enumFieldName.eDeliveryAddress4)).Value)
         End Get
         Set(value As String)
-            CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eDeliveryAddress4)).Value = value
+            Record.Fields.Item(FieldName(enumFieldName.eDeliveryAddress4)).Value = value
         End Set
     End Property
     Public Property DeliveryAddress5 As String
         Get
-            Return CStr(CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eDeliveryAddress5)).Value)
+            Return CStr(Record.Fields.Item(FieldName(enumFieldName.eDeliveryAddress5)).Value)
         End Get
         Set(value As String)
-            CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eDeliveryAddress5)).Value = value
+            Record.Fields.Item(FieldName(enumFieldName.eDeliveryAddress5)).Value = value
         End Set
     End Property
     Public Property DeliveryName As String
         Get
-            Return CStr(CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eDeliveryName)).Value)
+            Return CStr(Record.Fields.Item(FieldName(enumFieldName.eDeliveryName)).Value)
         End Get
         Set(value As String)
-            CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eDeliveryName)).Value = value
+            Record.Fields.Item(FieldName(enumFieldName.eDeliveryName)).Value = value
         End Set
     End Property
     Public Property DeliveryTelephone As String
         Get
-            Return CStr(CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eDeliveryTelephone)).Value)
+            Return CStr(Record.Fields.Item(FieldName(enumFieldName.eDeliveryTelephone)).Value)
         End Get
         Set(value As String)
-            CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eDeliveryTelephone)).Value = value
+            Record.Fields.Item(FieldName(enumFieldName.eDeliveryTelephone)).Value = value
         End Set
     End Property
     Public Property Terms As String
         Get
-            Return CStr(CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eTerms)).Value)
+            Return CStr(Record.Fields.Item(FieldName(enumFieldName.eTerms)).Value)
         End Get
         Set(value As String)
-            CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eTerms)).Value = value
+            Record.Fields.Item(FieldName(enumFieldName.eTerms)).Value = value
         End Set
     End Property
     Public Property TermsAgreedFlag As Boolean
         Get
             ' CBool converts whatever the field holds. A value that cannot convert raises
             ' InvalidCastException on read.
-            Return CBool(CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eTermsAgreedFlag)).Value)
+            Return CBool(Record.Fields.Item(FieldName(enumFieldName.eTermsAgreedFlag)).Value)
         End Get
         Set(value As Boolean)
-            CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eTermsAgreedFlag)).Value = value
+            Record.Fields.Item(FieldName(enumFieldName.eTermsAgreedFlag)).Value = value
         End Set
     End Property
     Public Property DefaultNominalCode As Integer
         Get
             ' CInt rounds a fractional value and raises an exception if the field value does not
             ' fit an Integer.
-            Return CInt(CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eDefaultNominalCode)).Value)
+            Return CInt(Record.Fields.Item(FieldName(enumFieldName.eDefaultNominalCode)).Value)
         End Get
         Set(value As Integer)
-            CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eDefaultNominalCode)).Value = value
+            Record.Fields.Item(FieldName(enumFieldName.eDefaultNominalCode)).Value = value
         End Set
     End Property
     Public Property WWW As String
         Get
-            Return CStr(CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eWWW)).Value)
+            Return CStr(Record.Fields.Item(FieldName(enumFieldName.eWWW)).Value)
         End Get
         Set(value As String)
-            CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eWWW)).Value = value
+            Record.Fields.Item(FieldName(enumFieldName.eWWW)).Value = value
         End Set
     End Property
     Public Property MemoOffset As Integer
         Get
-            Return CInt(CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eMemoOffset)).Value)
+            Return CInt(Record.Fields.Item(FieldName(enumFieldName.eMemoOffset)).Value)
         End Get
         Set(value As Integer)
-            CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eMemoOffset)).Value = value
+            Record.Fields.Item(FieldName(enumFieldName.eMemoOffset)).Value = value
         End Set
     End Property
     Public Property MemoSize As Integer
         Get
-            Return CInt(CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eMemoSize)).Value)
+            Return CInt(Record.Fields.Item(FieldName(enumFieldName.eMemoSize)).Value)
         End Get
         Set(value As Integer)
-            CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eMemoSize)).Value = value
+            Record.Fields.Item(FieldName(enumFieldName.eMemoSize)).Value = value
         End Set
     End Property
     Public Property Analysis1 As String
         Get
-            Return CStr(CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eAnalysis1)).Value)
+            Return CStr(Record.Fields.Item(FieldName(enumFieldName.eAnalysis1)).Value)
         End Get
         Set(value As String)
-            CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eAnalysis1)).Value = value
+            Record.Fields.Item(FieldName(enumFieldName.eAnalysis1)).Value = value
         End Set
     End Property
     Public Property Analysis2 As String
         Get
-            Return CStr(CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eAnalysis2)).Value)
+            Return CStr(Record.Fields.Item(FieldName(enumFieldName.eAnalysis2)).Value)
         End Get
         Set(value As String)
-            CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eAnalysis2)).Value = value
+            Record.Fields.Item(FieldName(enumFieldName.eAnalysis2)).Value = value
         End Set
     End Property
     Public Property Analysis3 As String
         Get
-            Return CStr(CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eAnalysis3)).Value)
+            Return CStr(Record.Fields.Item(FieldName(enumFieldName.eAnalysis3)).Value)
         End Get
         Set(value As String)
-            CType(Record, SageDataObject120.ISalesRecord).Fields.Item(FieldName(enumFieldName.eAnalysis3)).Value = value
+            Record.Fields.Item(FieldName(enumFieldName.eAnalysis3)).Value = value
         End Set
     End Property
 

@@ -184,18 +184,12 @@ Namespace SdoCore
         End Function
     End Class
 
-    Public Interface IPost(Of TItem As {DataObject, New})
-        ReadOnly Property Header As Fields
-        ReadOnly Property Items As Items(Of TItem)
-    End Interface
-
     ''' <summary>
     ''' A post: its header and item lines. Update numbers the header in NumberField and saves it
     ''' with its items, each carrying that number and its ITEM_NUMBER.
     ''' </summary>
     Public MustInherit Class Post(Of TItem As {DataObject, New})
         Inherits DataObject
-        Implements IPost(Of TItem)
         Private Shared ReadOnly _vNumbers As New Dictionary(Of String, String) From {{"TransactionPost", "TRAN_NUMBER"}, {"SopPost", "ORDER_NUMBER"}, {"Invoice", "INVOICE_NUMBER"}}
         Private _oItems As Items(Of TItem)
 
@@ -205,13 +199,13 @@ Namespace SdoCore
             End Get
         End Property
 
-        Public ReadOnly Property Header As Fields Implements IPost(Of TItem).Header
+        Public ReadOnly Property Header As Fields
             Get
                 Return Fields
             End Get
         End Property
 
-        Public ReadOnly Property Items As Items(Of TItem) Implements IPost(Of TItem).Items
+        Public ReadOnly Property Items As Items(Of TItem)
             Get
                 If _oItems Is Nothing Then _oItems = New Items(Of TItem) With {.Workspace = Workspace}
                 Return _oItems
@@ -245,31 +239,10 @@ Namespace SdoCore
         End Function
     End Class
 
-    Public Interface ISalesData
-        ReadOnly Property Fields As Fields
-    End Interface
-
-    Public Interface ISalesRecord
-        Inherits ISalesData
-        Property Memo As String
-    End Interface
-
-    Public Class SalesDataBase
-        Inherits DataObject
-        Implements ISalesData
-
-        Private ReadOnly Property ISalesData_Fields As Fields Implements ISalesData.Fields
-            Get
-                Return Fields
-            End Get
-        End Property
-    End Class
-
     Public Class SalesRecordBase
-        Inherits SalesDataBase
-        Implements ISalesRecord
+        Inherits DataObject
 
-        Public Property Memo As String Implements ISalesRecord.Memo
+        Public Property Memo As String
             Get
                 Return CStr(Fields("MEMO").Value)
             End Get

@@ -20,22 +20,12 @@ Namespace SageDataObject150
         BankReceipt = 12
     End Enum
 
-    Public Interface ISalesRecord
-        Inherits SdoCore.ISalesRecord
-    End Interface
-
     Public Class SalesRecord
         Inherits SalesRecordBase
-        Implements ISalesRecord
     End Class
 
-    Public Interface ISalesData
-        Inherits SdoCore.ISalesData
-    End Interface
-
     Public Class SalesData
-        Inherits SalesDataBase
-        Implements ISalesData
+        Inherits DataObject
     End Class
 
     Public Class StockRecord
@@ -54,12 +44,7 @@ Namespace SageDataObject150
         Inherits DataObject
     End Class
 
-    Public Interface ISopPost
-        Inherits IPost(Of SopItem)
-    End Interface
-
     Public Class SopPost
         Inherits Post(Of SopItem)
-        Implements ISopPost
     End Class
 End Namespace
