@@ -218,7 +218,6 @@ Public Class ActContacts
     Public Function SetCurrentContact(ByVal sFullName As String) As Boolean
 
         Dim resultColumn As CriteriaColumn = ActConnection.Instance.Framework.Lookups.GetCriteriaColumn(_ACT_TBL, "FULLNAME", True)
-        Dim oContact As Contact
         Dim aCriteria() As Criteria = {New Criteria(CType(0, LogicalOperator), 0, 0, resultColumn, CType(3, OperatorEnum), sFullName)}
         Dim lookup As ContactLookup = ActConnection.Instance.Framework.Lookups.LookupContactsReplace(aCriteria, True, True)
         Dim oContacts As ContactList = lookup.GetContacts(Nothing)
@@ -229,7 +228,6 @@ Public Class ActContacts
         resultColumn = Nothing
         aCriteria = Nothing
         oContacts = Nothing
-        oContact = Nothing
 
         Return True
 
@@ -564,7 +562,6 @@ Public Class ActContacts
         ' the list with a last-name lookup.
         If String.IsNullOrEmpty(sFilter) Then
 
-            Dim oContact As Contact
             Dim descriptor As ContactFieldDescriptor = ActConnection.Instance.Framework.Contacts.GetContactFieldDescriptor(FieldName(enumFieldName.e_31_FullName), True)
             Dim aSort() As SortCriteria = {New SortCriteria(descriptor, ListSortDirection.Ascending)}
             Dim oContacts As ContactList = ActConnection.Instance.Framework.Contacts.GetContacts(aSort)
@@ -573,7 +570,6 @@ Public Class ActContacts
             ' empty.
             Me.Index = 0
 
-            oContact = Nothing
             oContacts = Nothing
             descriptor = Nothing
             aSort = Nothing
@@ -581,9 +577,7 @@ Public Class ActContacts
         Else
 
             Dim resultColumn As CriteriaColumn = ActConnection.Instance.Framework.Lookups.GetCriteriaColumn(_ACT_TBL, FieldNameOnly(enumFieldName.e_3_LastName), True)
-            Dim sSearch As String = sFilter
-            Dim oContact As Contact
-            Dim aCriteria() As Criteria = {New Criteria(CType(0, LogicalOperator), 0, 0, resultColumn, CType(1, OperatorEnum), sSearch)}
+            Dim aCriteria() As Criteria = {New Criteria(CType(0, LogicalOperator), 0, 0, resultColumn, CType(1, OperatorEnum), sFilter)}
             Dim lookup As ContactLookup = ActConnection.Instance.Framework.Lookups.LookupContactsReplace(aCriteria, True, True)
             Dim oContacts As ContactList = lookup.GetContacts(Nothing)
             _oContacts = oContacts
@@ -593,7 +587,6 @@ Public Class ActContacts
             resultColumn = Nothing
             aCriteria = Nothing
             oContacts = Nothing
-            oContact = Nothing
 
         End If
 
@@ -607,7 +600,6 @@ Public Class ActContacts
         'Do Lookup for Specific Contact
         Dim oResultColumn As CriteriaColumn = ActConnection.Instance.Framework.Lookups.GetCriteriaColumn(_ACT_TBL, FieldNameOnly(enumFieldName.e_3_LastName), True)
         Dim oResultColumn2 As CriteriaColumn = ActConnection.Instance.Framework.Lookups.GetCriteriaColumn(_ACT_TBL, FieldNameOnly(enumFieldName.e_9_BusinessPostcode), True)
-        Dim oContact As Contact
         ' Both criteria are built from the last name and the business postcode, not the home
         ' postcode.
         Dim aCriteria() As Criteria = {New Criteria(CType(1, LogicalOperator), 0, 0, oResultColumn, CType(1, OperatorEnum), sLastName), _
@@ -630,7 +622,6 @@ Public Class ActContacts
         oResultColumn2 = Nothing
         aCriteria = Nothing
         oContacts = Nothing
-        oContact = Nothing
 
         Return bResults
 
