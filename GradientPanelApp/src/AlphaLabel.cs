@@ -67,7 +67,7 @@ namespace GradientPanelApp
 		{
 			// Alpha 0 leaves the background fully clear and 255 fully covers it with BackColor;
 			// for example, 128 lets roughly half of the gradient show.
-			Color color = Color.FromArgb(alpha, (this.BackColor).R, (this.BackColor).G, (this.BackColor).B);
+			Color color = Color.FromArgb(alpha, this.BackColor.R, this.BackColor.G, this.BackColor.B);
 			Brush brush = new SolidBrush(color);
 			e.Graphics.FillRectangle(brush, this.ClientRectangle);
 			brush.Dispose();
